@@ -272,7 +272,8 @@ Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Matches raw substrings of the upper-cased name. The first branch that matches wins, and a
+    ''' Matches substrings of the upper-cased name, and a Ryzen's series by the first digit of its
+    ''' model number ("RYZEN 7 5800X" is a 5000). The first branch that matches wins, and a
     ''' name that matches nothing returns "14nm".
     ''' </summary>
     Private Function GetLithography(cpuName As String) As String
@@ -289,11 +290,11 @@ Public Class MainForm
         ElseIf cpuName.Contains("7TH") OrElse cpuName.Contains("6TH") Then
             Return "14nm"
         ElseIf cpuName.Contains("RYZEN") Then
-            If cpuName.Contains("7000") Then
+            If Regex.IsMatch(cpuName, "\b7\d{3}") Then
                 Return "5nm"
-            ElseIf cpuName.Contains("5000") OrElse cpuName.Contains("4000") Then
+            ElseIf Regex.IsMatch(cpuName, "\b[54]\d{3}") Then
                 Return "7nm"
-            ElseIf cpuName.Contains("3000") OrElse cpuName.Contains("2000") Then
+            ElseIf Regex.IsMatch(cpuName, "\b[32]\d{3}") Then
                 Return "12nm"
             Else
                 Return "14nm"
