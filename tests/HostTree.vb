@@ -59,9 +59,13 @@ Friend Module Driver
         Return form
     End Function
 
+    ''' <summary>
+    ''' Ticks as the timer does, one interval apart, so that the load counters measure a second.
+    ''' </summary>
     Public Sub Tick(form As MainForm, Optional times As Integer = 1)
         Dim onTick = GetType(Timer).GetMethod("OnTick", BindingFlags.NonPublic Or BindingFlags.Instance)
         For i = 1 To times
+            Threading.Thread.Sleep(form.tmrUpdate.Interval)
             onTick.Invoke(form.tmrUpdate, {EventArgs.Empty})
         Next
     End Sub

@@ -42,6 +42,8 @@ Public Class SensorTests
         Tick(form)
         tree.Sensor("temp2", "Core 0", 40000)
         tree.Sensor("temp3", "CPU Core #1", 85000)
+        ' The grid shows the loads read on the tick before; a counter's negative reading is N/A.
+        Dim load = CoreLoads()(1)
         Tick(form)
 
         Assert.AreEqual({"40°C", "40°C", "50°C"}, {Cell(form, 0, "ColCurrent"), Cell(form, 0, "ColMin"), Cell(form, 0, "ColMax")})
@@ -49,7 +51,7 @@ Public Class SensorTests
         Assert.AreEqual(Drawing.Color.LightGreen, form.dgvTemperatures.Rows(0).Cells("ColCurrent").Style.BackColor)
         Assert.AreEqual(Drawing.Color.Red, form.dgvTemperatures.Rows(1).Cells("ColCurrent").Style.BackColor)
         Assert.AreEqual("100°C", Cell(form, 0, "ColTjMax"))
-        StringAssert.IsMatch("^\d+%$", Cell(form, 1, "ColLoad"))
+        Assert.AreEqual(If(load >= 0, load.ToString("F0") & "%", "N/A"), Cell(form, 1, "ColLoad"))
     End Sub
 
     <Test>
@@ -71,7 +73,8 @@ Public Class SensorTests
         tree.Sensor("power1", "Package", Nothing)
         Tick(form)
         Assert.AreEqual("N/A", Cell(form, 0, "ColPower"))
-        Assert.AreEqual((CoreLoads().Average() / 100 * 65 + 15).ToString("F1") & "W", form.lblTotalPower.Text)
+        Dim loads = CoreLoads().Where(Function(coreLoad) coreLoad >= 0)
+        Assert.AreEqual(If(loads.Any(), loads.Average() / 100 * 65 + 15, 0).ToString("F1") & "W", form.lblTotalPower.Text)
     End Sub
 
     <Test>
