@@ -93,9 +93,26 @@ Friend Module Driver
         Return Double.Parse(label.Text.TrimEnd("W"c))
     End Function
 
-    Public Sub CloseMainForm(form As MainForm)
-        If form Is Nothing OrElse form.IsDisposed Then Return
-        form.Close()
-        form.Dispose()
-    End Sub
 End Module
+
+''' <summary>
+''' Each test writes its own tree, and the main form it opens is closed after it.
+''' </summary>
+Public MustInherit Class MainFormTest
+    Friend tree As HostTree
+    Friend form As MainForm
+
+    <SetUp>
+    Public Sub NewTree()
+        tree = New HostTree()
+    End Sub
+
+    <TearDown>
+    Public Sub CloseAll()
+        If form IsNot Nothing AndAlso Not form.IsDisposed Then
+            form.Close()
+            form.Dispose()
+        End If
+        tree.Dispose()
+    End Sub
+End Class

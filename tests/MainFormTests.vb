@@ -4,20 +4,12 @@ Imports System.Diagnostics
 ''' The start, the menus, the About dialog and the CPU dropdown.
 ''' </summary>
 Public Class MainFormTests
-    Private tree As HostTree
-    Private form As MainForm
+    Inherits MainFormTest
 
     <SetUp>
     Public Sub WriteTree()
-        tree = New HostTree()
         tree.CpuInfo("AMD Ryzen 7 5800X 8-Core Processor", 4, 8)
         tree.Sensor("temp1", "Core 0", 45000)
-    End Sub
-
-    <TearDown>
-    Public Sub CloseAll()
-        CloseMainForm(form)
-        tree.Dispose()
     End Sub
 
     <Test>

@@ -2,19 +2,7 @@
 ''' The Processor Information box, from the Win32_Processor stand-in.
 ''' </summary>
 Public Class ProcessorInfoTests
-    Private tree As HostTree
-    Private form As MainForm
-
-    <SetUp>
-    Public Sub WriteTree()
-        tree = New HostTree()
-    End Sub
-
-    <TearDown>
-    Public Sub CloseAll()
-        CloseMainForm(form)
-        tree.Dispose()
-    End Sub
+    Inherits MainFormTest
 
     <Test>
     Public Sub LoadShowsTheProcessor()

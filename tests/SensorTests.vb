@@ -2,19 +2,11 @@
 ''' Sensor discovery and what each tick paints: the per-core grid, the summary and the VID label.
 ''' </summary>
 Public Class SensorTests
-    Private tree As HostTree
-    Private form As MainForm
+    Inherits MainFormTest
 
     <SetUp>
     Public Sub WriteTree()
-        tree = New HostTree()
         tree.CpuInfo("AMD Ryzen 7 5800X 8-Core Processor", 2, 2)
-    End Sub
-
-    <TearDown>
-    Public Sub CloseAll()
-        CloseMainForm(form)
-        tree.Dispose()
     End Sub
 
     ''' <summary>
