@@ -20,12 +20,12 @@ Friend Class HostTree
     ''' <summary>
     ''' One cpuinfo block for each logical processor. A model of Nothing leaves "model name" out.
     ''' </summary>
-    Public Sub CpuInfo(model As String, cores As Integer, siblings As Integer, Optional megahertz As String = "3800.000")
+    Public Sub CpuInfo(model As String, cores As Integer, siblings As Integer)
         Dim text As New Text.StringBuilder()
         For processor = 0 To siblings - 1
             text.Append($"processor{vbTab}: {processor}{vbLf}cpu family{vbTab}: 25{vbLf}model{vbTab}{vbTab}: 33{vbLf}")
             If model IsNot Nothing Then text.Append($"model name{vbTab}: {model}{vbLf}")
-            text.Append($"stepping{vbTab}: 0{vbLf}cpu MHz{vbTab}{vbTab}: {megahertz}{vbLf}physical id{vbTab}: 0{vbLf}")
+            text.Append($"stepping{vbTab}: 0{vbLf}cpu MHz{vbTab}{vbTab}: 3800.000{vbLf}physical id{vbTab}: 0{vbLf}")
             text.Append($"siblings{vbTab}: {siblings}{vbLf}cpu cores{vbTab}: {cores}{vbLf}{vbLf}")
         Next
         Write("/proc/cpuinfo", text.ToString())

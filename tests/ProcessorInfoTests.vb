@@ -6,7 +6,7 @@ Public Class ProcessorInfoTests
 
     <Test>
     Public Sub LoadShowsTheProcessor()
-        tree.CpuInfo("AMD Ryzen 7 5800X 8-Core Processor", 8, 16, "3800.000")
+        tree.CpuInfo("AMD Ryzen 7 5800X 8-Core Processor", 8, 16)
         form = OpenMainForm()
         Assert.AreEqual("AMD Ryzen 7 5800X 8-Core Processor", form.lblModelValue.Text)
         Assert.AreEqual("8 Core(s)", form.lblCores.Text)
