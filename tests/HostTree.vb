@@ -36,9 +36,9 @@ Friend Class HostTree
     ''' microwatts); a value of Nothing removes its reading.
     ''' </summary>
     Public Sub Sensor(name As String, label As String, value As Integer?)
-        Write($"/sys/class/hwmon/hwmon0/{name}_label", label)
-        Dim inputFile = Path.Combine(Root, $"sys/class/hwmon/hwmon0/{name}_input")
-        If value.HasValue Then Write($"/sys/class/hwmon/hwmon0/{name}_input", value.ToString()) Else File.Delete(inputFile)
+        Dim stem = "/sys/class/hwmon/hwmon0/" & name
+        Write(stem & "_label", label)
+        If value.HasValue Then Write(stem & "_input", value.ToString()) Else File.Delete(Path.Combine(Root, stem.TrimStart("/"c) & "_input"))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
