@@ -604,6 +604,11 @@ Public Class MainForm
                 End If
             Next
 
+            ' A package temperature stands in for the cores only when no core reports its own.
+            Dim hasCoreTemperatures = cpuHardware.Sensors.Any(Function(s) s.SensorType = SensorType.Temperature AndAlso s.Value.HasValue AndAlso
+                s.Name.ToLower().Contains("core") AndAlso Not s.Name.ToLower().Contains("distance") AndAlso
+                ExtractCoreNumber(s.Name) >= 0 AndAlso ExtractCoreNumber(s.Name) < coreTemperatures.Count)
+
             For Each sensor In cpuHardware.Sensors
                 If sensor.Value.HasValue Then
                     Dim sensorName As String = sensor.Name
@@ -612,13 +617,13 @@ Public Class MainForm
 
                     ' Handle individual core temperatures
                     If sensor.SensorType = SensorType.Temperature Then
-                        ' Pattern 1: "CPU Core #0", "Core 0", "Core #0"
-                        If sensorNameLower.Contains("core") AndAlso (sensorNameLower.Contains("#") OrElse Regex.IsMatch(sensorNameLower, "\d")) Then
+                        ' Pattern 1: "CPU Core #1", "Core 1", "Core #1"; a core's distance to TjMax is no temperature
+                        If sensorNameLower.Contains("core") AndAlso Not sensorNameLower.Contains("distance") AndAlso (sensorNameLower.Contains("#") OrElse Regex.IsMatch(sensorNameLower, "\d")) Then
                             Dim coreIndex As Integer = ExtractCoreNumber(sensorName)
                             If coreIndex >= 0 AndAlso coreIndex < coreTemperatures.Count Then
                                 UpdateCoreTemperature(coreIndex, value)
                             End If
-                        ElseIf sensorNameLower.Contains("cpu") AndAlso sensorNameLower.Contains("package") Then
+                        ElseIf sensorNameLower.Contains("cpu") AndAlso sensorNameLower.Contains("package") AndAlso Not hasCoreTemperatures Then
                             ' Generic package temperature - distribute to cores if no core-specific sensors
                             For i As Integer = 0 To coreTemperatures.Count - 1
                                 UpdateCoreTemperature(i, value)
@@ -735,25 +740,26 @@ Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Patterns are tried in order and the first match wins, so "CPU Core #3" gives 3 from "#(\d+)"
-    ''' and "Core 2" gives 2. Returns -1 when nothing matches, or when the digits overflow
-    ''' Integer.Parse. Callers skip negative indexes.
+    ''' Sensor names number the cores from 1, so the index is one less. Patterns are tried in order
+    ''' and the first match wins, so "CPU Core #3" gives 2 from "#(\d+)" and "Core 2" gives 1.
+    ''' Returns -1 when nothing matches, or when the digits overflow Integer.Parse. Callers skip
+    ''' negative indexes.
     ''' </summary>
     Private Function ExtractCoreNumber(sensorName As String) As Integer
         ' Core number extraction for different sensor naming patterns
         Try
             Dim patterns() As String = {
-                "#(\d+)",                    ' Core #0, Core #1
-                "core\s*(\d+)",             ' Core 0, Core 1
-                "cpu\s*core\s*(\d+)",       ' CPU Core 0, CPU Core 1
-                "(\d+)(?=\s*$)",            ' Ends with number: "Core 0" -> extracts 0
-                "core\s*#?\s*(\d+)"         ' Core # 0, Core#0, etc.
+                "#(\d+)",                    ' Core #1, Core #2
+                "core\s*(\d+)",             ' Core 1, Core 2
+                "cpu\s*core\s*(\d+)",       ' CPU Core 1, CPU Core 2
+                "(\d+)(?=\s*$)",            ' Ends with number: "Core 1" -> extracts 1
+                "core\s*#?\s*(\d+)"         ' Core # 1, Core#1, etc.
             }
 
             For Each pattern In patterns
                 Dim found As Match = Regex.Match(sensorName, pattern, RegexOptions.IgnoreCase)
                 If found.Success Then
-                    Return Integer.Parse(found.Groups(1).Value)
+                    Return Integer.Parse(found.Groups(1).Value) - 1
                 End If
             Next
         Catch ex As Exception

@@ -1,7 +1,7 @@
 ' Stand-in for the LibreHardwareMonitor library, which no package registry here serves. It holds
 ' only the members MainForm calls, and reads the Linux kernel's own sensors (see HostFiles): one
 ' CPU whose sensors are /sys/class/hwmon's temperatures, voltages and powers and the cores'
-' current clocks from /sys/devices/system/cpu.
+' current clocks from /sys/devices/system/cpu. Like the library, it numbers the cores from 1.
 Namespace LibreHardwareMonitor.Hardware
     Public Enum HardwareType
         Cpu
@@ -101,6 +101,8 @@ Namespace LibreHardwareMonitor.Hardware
                         If Not found.Success Then Continue For
                         Dim labelFile = Path.Combine(folder, found.Value & "_label")
                         Dim label = If(File.Exists(labelFile), File.ReadAllText(labelFile).Trim(), found.Value)
+                        ' coretemp labels its cores from "Core 0".
+                        label = Regex.Replace(label, "^Core (\d+)$", Function(core) "CPU Core #" & (CInt(core.Groups(1).Value) + 1))
                         Select Case found.Groups(1).Value
                             Case "temp" : readings.Add(New KernelSensor(label, SensorType.Temperature, inputFile, 1000))
                             Case "in" : readings.Add(New KernelSensor(label, SensorType.Voltage, inputFile, 1000))
@@ -118,7 +120,7 @@ Namespace LibreHardwareMonitor.Hardware
                 For Each core In cores
                     ' scaling_cur_freq holds kHz.
                     Dim inputFile = Path.Combine(cpuFolder, core.Value, "cpufreq", "scaling_cur_freq")
-                    If File.Exists(inputFile) Then readings.Add(New KernelSensor("Core #" & core.Groups(1).Value, SensorType.Clock, inputFile, 1000))
+                    If File.Exists(inputFile) Then readings.Add(New KernelSensor("Core #" & (CInt(core.Groups(1).Value) + 1), SensorType.Clock, inputFile, 1000))
                 Next
             End If
         End Sub

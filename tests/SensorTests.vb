@@ -29,11 +29,14 @@ Public Class SensorTests
     <Test>
     Public Sub GridFollowsEachCore()
         tree.Sensor("temp2", "Core 0", 50000)
-        tree.Sensor("temp3", "CPU Core #1", 70000)
+        tree.Sensor("temp3", "CPU Core #2", 70000)
+        ' Neither a core's distance to TjMax nor the package temperature is a core's own reading.
+        tree.Sensor("temp4", "CPU Core #1 Distance to TjMax", 30000)
+        tree.Sensor("temp5", "CPU Package", 65000)
         form = OpenMainForm()
         Tick(form)
         tree.Sensor("temp2", "Core 0", 40000)
-        tree.Sensor("temp3", "CPU Core #1", 85000)
+        tree.Sensor("temp3", "CPU Core #2", 85000)
         ' The grid shows the loads read on the tick before; a counter's negative reading is N/A.
         Dim load = CoreLoads()(1)
         Tick(form)
@@ -44,6 +47,12 @@ Public Class SensorTests
         Assert.AreEqual(Drawing.Color.Red, form.dgvTemperatures.Rows(1).Cells("ColCurrent").Style.BackColor)
         Assert.AreEqual("100°C", Cell(form, 0, "ColTjMax"))
         Assert.AreEqual(If(load >= 0, load.ToString("F0") & "%", "N/A"), Cell(form, 1, "ColLoad"))
+
+        ' With no core reading left, the package temperature stands in for each core.
+        tree.Sensor("temp2", "Core 0", Nothing)
+        tree.Sensor("temp3", "CPU Core #2", Nothing)
+        Tick(form)
+        Assert.AreEqual({"65°C", "65°C"}, {Cell(form, 0, "ColCurrent"), Cell(form, 1, "ColCurrent")})
     End Sub
 
     <Test>
