@@ -605,9 +605,9 @@ Public Class MainForm
             Next
 
             ' A package temperature stands in for the cores only when no core reports its own.
-            Dim hasCoreTemperatures = cpuHardware.Sensors.Any(Function(s) s.SensorType = SensorType.Temperature AndAlso s.Value.HasValue AndAlso
-                s.Name.ToLower().Contains("core") AndAlso Not s.Name.ToLower().Contains("distance") AndAlso
-                ExtractCoreNumber(s.Name) >= 0 AndAlso ExtractCoreNumber(s.Name) < coreTemperatures.Count)
+            Dim hasCoreTemperatures = cpuHardware.Sensors.
+                Where(Function(s) s.SensorType = SensorType.Temperature AndAlso s.Value.HasValue AndAlso IsCoreTemperatureName(s.Name.ToLower())).
+                Select(Function(s) ExtractCoreNumber(s.Name)).Any(Function(coreIndex) coreIndex >= 0 AndAlso coreIndex < coreTemperatures.Count)
 
             For Each sensor In cpuHardware.Sensors
                 If sensor.Value.HasValue Then
@@ -617,8 +617,8 @@ Public Class MainForm
 
                     ' Handle individual core temperatures
                     If sensor.SensorType = SensorType.Temperature Then
-                        ' Pattern 1: "CPU Core #1", "Core 1", "Core #1"; a core's distance to TjMax is no temperature
-                        If sensorNameLower.Contains("core") AndAlso Not sensorNameLower.Contains("distance") AndAlso (sensorNameLower.Contains("#") OrElse Regex.IsMatch(sensorNameLower, "\d")) Then
+                        ' Pattern 1: "CPU Core #1", "Core 1", "Core #1"
+                        If IsCoreTemperatureName(sensorNameLower) Then
                             Dim coreIndex As Integer = ExtractCoreNumber(sensorName)
                             If coreIndex >= 0 AndAlso coreIndex < coreTemperatures.Count Then
                                 UpdateCoreTemperature(coreIndex, value)
@@ -738,6 +738,14 @@ Public Class MainForm
             ' Ignore load update errors
         End Try
     End Sub
+
+    ''' <summary>
+    ''' A name with "core" and a "#" or digit, such as "cpu core #1". A core's distance to TjMax is
+    ''' no temperature.
+    ''' </summary>
+    Private Function IsCoreTemperatureName(sensorNameLower As String) As Boolean
+        Return sensorNameLower.Contains("core") AndAlso Not sensorNameLower.Contains("distance") AndAlso (sensorNameLower.Contains("#") OrElse Regex.IsMatch(sensorNameLower, "\d"))
+    End Function
 
     ''' <summary>
     ''' Sensor names number the cores from 1, so the index is one less. Patterns are tried in order
