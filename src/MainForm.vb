@@ -831,7 +831,7 @@ Public Class MainForm
         Me.Close()
     End Sub
 
-    Private Sub OptionsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OptionsToolStripMenuItem.Click
+    Private Sub AboutToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AboutToolStripMenuItem.Click
         ' Show About dialog
         Using aboutDialog As New AboutBox()
             aboutDialog.ShowDialog(Me)

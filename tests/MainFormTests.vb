@@ -73,7 +73,7 @@ Public Class MainFormTests
                 about.btnOK.PerformClick()
             End Sub
         closer.Start()
-        form.OptionsToolStripMenuItem.PerformClick()
+        form.AboutToolStripMenuItem.PerformClick()
         closer.Dispose()
 
         Assert.AreEqual({"About ThermaSense", "ThermaSense", "Version 2.0", "Real-time per-core CPU temperature, power and clock monitor"}, texts)
