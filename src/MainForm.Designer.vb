@@ -628,8 +628,6 @@ Partial Class MainForm
     Friend WithEvents lblAppName As Label
     Friend WithEvents lblAppDesc As Label
     Friend WithEvents pnlDivider As Panel
-    Friend WithEvents Label2 As Label
-    Friend WithEvents Label4 As Label
     Friend WithEvents ColCoreName As DataGridViewTextBoxColumn
     Friend WithEvents ColPower As DataGridViewTextBoxColumn
     Friend WithEvents ColTjMax As DataGridViewTextBoxColumn
