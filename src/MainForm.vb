@@ -617,7 +617,7 @@ Public Class MainForm
 
                     ' Handle individual core temperatures
                     If sensor.SensorType = SensorType.Temperature Then
-                        ' Pattern 1: "CPU Core #1", "Core 1", "Core #1"
+                        ' A core's own sensor: "CPU Core #1", "Core 1", "Core #1"
                         If IsCoreTemperatureName(sensorNameLower) Then
                             Dim coreIndex As Integer = ExtractCoreNumber(sensorName)
                             If coreIndex >= 0 AndAlso coreIndex < coreTemperatures.Count Then
@@ -635,7 +635,7 @@ Public Class MainForm
                     If sensor.SensorType = SensorType.Power Then
                         ' Check for package/total power first
                         If sensorNameLower.Contains("package") OrElse sensorNameLower.Contains("cpu package") Then
-                            packagePower = CDbl(value)
+                            packagePower = value
                             ' Distribute package power proportionally to core load
                             Dim totalLoad As Double = 0
                             For Each entry In coreTemperatures
@@ -664,7 +664,7 @@ Public Class MainForm
                                     Dim coreIndex As Integer = ExtractCoreNumber(sensorName)
                                     If coreIndex >= 0 AndAlso coreIndex < coreTemperatures.Count Then
                                         Dim data = coreTemperatures(coreIndex)
-                                        data.Power = CDbl(value)
+                                        data.Power = value
                                         coreTemperatures(coreIndex) = data
                                     End If
                                 End If
@@ -677,7 +677,7 @@ Public Class MainForm
                         Dim coreIndex As Integer = ExtractCoreNumber(sensorName)
                         If coreIndex >= 0 AndAlso coreIndex < coreTemperatures.Count Then
                             Dim data = coreTemperatures(coreIndex)
-                            data.Clock = CDbl(value)
+                            data.Clock = value
                             coreTemperatures(coreIndex) = data
                         End If
                     End If
